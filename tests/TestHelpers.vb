@@ -8,10 +8,15 @@
 Public MustInherit Class SavedBoundsSetAside
     Implements IDisposable
 
-    Protected Const REG_KEY As String = "SOFTWARE\myTool\CsvView01"
+    Private Const PARENT_KEY As String = "SOFTWARE\myTool"
+    Private Const REG_KEY As String = PARENT_KEY & "\CsvView01"
     Private ReadOnly saved As New Dictionary(Of String, Object)
+    Private ReadOnly hadParent As Boolean
 
     Protected Sub New()
+        Using parent = Registry.CurrentUser.OpenSubKey(PARENT_KEY)
+            hadParent = parent IsNot Nothing
+        End Using
         Using key = Registry.CurrentUser.OpenSubKey(REG_KEY)
             If key IsNot Nothing Then
                 For Each name In key.GetValueNames()
@@ -23,7 +28,7 @@ Public MustInherit Class SavedBoundsSetAside
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Registry.CurrentUser.DeleteSubKeyTree(REG_KEY, False)
+        Registry.CurrentUser.DeleteSubKeyTree(If(hadParent, REG_KEY, PARENT_KEY), False)
         If saved.Count = 0 Then Exit Sub
         Using key = Registry.CurrentUser.CreateSubKey(REG_KEY)
             For Each pair In saved
