@@ -65,7 +65,7 @@ Public Class Form2Tests
                 main.Drop(upper, "notes.txt", ".csv", lower)
             End Using
             Assert.Equal({"ファイル名のエラー", "ファイル名のエラー"}, boxes)
-            Assert.Equal({upper, lower}, main.MdiChildren.Select(Function(c) c.Text).OrderBy(Function(t) t = lower))
+            Assert.Equal({upper, lower}, main.MdiChildren.Select(Function(c) c.Text))
         End Using
     End Sub
 
