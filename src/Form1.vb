@@ -91,6 +91,7 @@ Public Class Form1
         mySize.Width = CType(keyCtrl.GetValue("WIDTH", iWidth * 0.6), Integer)
         mySize.Height = CType(keyCtrl.GetValue("HEIGHT", iHeight * 0.6), Integer)
         Me.Size = mySize
+        keyCtrl.Close()
     End Sub
 
     Private Sub Form1_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Move
