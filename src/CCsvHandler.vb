@@ -218,14 +218,14 @@ Public Class CCsvHandler
     ''' <summary>
     ''' openStreamFile must succeed first. bEOF becomes True once the returned record is the last.
     ''' </summary>
-    Public Function ReadStereamData() As Collection
+    Public Function ReadStreamData() As Collection
         Dim ret As Collection
         Dim bret As Boolean
         Dim wStr As String
         bret = readBuffer(wStr)
         ret = SplitBuffer(wStr)
         bEOF = Not (bret)
-        ReadStereamData = ret
+        ReadStreamData = ret
     End Function
 
     Public Function IsEof() As Boolean

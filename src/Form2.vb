@@ -36,7 +36,7 @@ Public Class Form2
             ListView1.Columns.Add(CStr(i), 100, HorizontalAlignment.Left)
         Next i
         Do Until csv.IsEof()
-            aryStr = csv.ReadStereamData()
+            aryStr = csv.ReadStreamData()
             lvItem = New ListViewItem
             For i = 1 To aryStr.Count
                 If i = 1 Then

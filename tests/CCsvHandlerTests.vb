@@ -20,7 +20,7 @@ Public Class CCsvHandlerTests
         Dim records As New List(Of String())
         Assert.True(csv.openStreamFile())
         Do Until csv.IsEof()
-            records.Add(csv.ReadStereamData().Cast(Of String)().ToArray())
+            records.Add(csv.ReadStreamData().Cast(Of String)().ToArray())
         Loop
         csv.CloseStreamFile()
         Assert.Equal({New String() {"a", "b,c", "d"}, New String() {"x""""y", "", "z"}, New String() {"multiline", "end"}}, records)
