@@ -34,15 +34,15 @@ Public Class Form1
     ''' sees progress while the child window loads.
     ''' </summary>
     Public Sub OpenSubWindow(ByVal sFile As String)
-        Dim cForm As Form
+        Dim cForm As Form2
         StatusBar1.Text = sFile + "の読み込み中"
         cForm = New Form2
         cForm.MdiParent = Me
-        DirectCast(cForm, Form2).fname = sFile
+        cForm.fname = sFile
         Me.Cursor = Cursors.WaitCursor
         cForm.Show()
         cForm.Activate()
-        CType(cForm, Form2).ReadCsvFile()
+        cForm.ReadCsvFile()
         Me.Cursor = Cursors.Default
         StatusBar1.Text = ""
     End Sub
