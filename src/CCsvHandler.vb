@@ -21,9 +21,7 @@ Public Class CCsvHandler
     End Sub
 
     Public Function myName() As String
-        Dim ret As String
-        ret = myFile
-        myName = ret
+        myName = myFile
     End Function
 
     ''' <summary>
@@ -61,12 +59,10 @@ Public Class CCsvHandler
         Dim i, pos1 As Integer
         Dim str As String
         Dim ret As Collection
-        Dim cc As Short
         Dim leng As Integer
         ret = New Collection
         leng = Len(buf)
         pos1 = 0
-        cc = 0
         Dim dbquote As Boolean = False
         For i = 1 To leng
             If Mid(buf, i, 1) = Chr(44) Then
